@@ -1,5 +1,5 @@
 Imports System.IO
-Namespace WindowsApplication1
+Namespace GemBackup
 Public Class Form1
     'Create variables
     Dim BackupPath As String   'variable that should be set to default Backup path
@@ -156,6 +156,7 @@ Public Class Form1
         ToolStripLabel2.Text = "Please select task(s) to be performed"
         ToolStripLabel2.Visible = True
         Me.Icon = My.Resources._1296900823_Backup_Green_Button
+        Launcher.Show()
     End Sub
 
     Private Sub CheckBox_SelectAllTasks_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Bckp_SelectAllTasks.CheckedChanged
