@@ -68,6 +68,13 @@ Public Class JobTests
                    Assert.Equal("logo two", File.ReadAllText("c:/Progra~1/Ixteren/Logos/logo2.bmp"))
                    Assert.False(Directory.Exists("C:/Temp"))
                    Assert.Equal(" Restore operations finished", form1.ToolStripLabel2.Text)
+                   Directory.CreateDirectory("C:/Temp")
+                   File.WriteAllText("C:/Temp/notes.txt", "mine")
+                   Using answers As New Answerer With {.FolderPath = Path.GetFullPath(BackupSet(Backups, "to_restore"))}
+                       form1.CheckBox_Restore_GsReg.Checked = True
+                       form1.Btn_Restore.PerformClick()
+                   End Using
+                   Assert.Equal({"notes.txt"}, Directory.GetFiles("C:/Temp").Select(Function(f) Path.GetFileName(f)))
                End Sub)
     End Sub
 
@@ -102,6 +109,12 @@ Public Class JobTests
                    Assert.Contains("MachineNumber", Ui.Gunzip(Directory.GetFiles("E:/GemScriptorBackup/Reg", "7_GEMScriptorConf_*.go").Single()))
                    Assert.Contains("COM1", Ui.Gunzip(Directory.GetFiles("E:/GemScriptorBackup/Reg", "7_GalilConf_*.go").Single()))
                    Assert.Equal("Done", launcher.Label3.Text)
+                   Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Galil")
+                   Using answers As New Answerer
+                       launcher.Button_deviceSelected.PerformClick()
+                       Assert.Contains("GalilConf", answers.Messages.Single())
+                   End Using
+                   Assert.Single(Directory.GetFiles("E:/GemScriptorBackup/Reg", "7_GalilConf_*.go"))
                End Sub)
     End Sub
 
@@ -116,10 +129,11 @@ Public Class JobTests
                    launcher.Button_advanced.PerformClick()
                    Assert.True(form1.Visible)
                    Assert.False(launcher.Visible)
+                   form1.Visible = False
                    launcher.Show()
                    launcher.Button_abord.PerformClick()
                    Assert.False(launcher.Visible)
-                   Assert.True(form1.Visible)
+                   Assert.True(form1.IsDisposed)
                End Sub)
     End Sub
 

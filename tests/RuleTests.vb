@@ -26,10 +26,16 @@ Public Class RuleTests
     Public Sub Form1StopsWhenNoTaskOrNoBackupSetIsChosen()
         Ui.Run(Sub()
                    Dim form1 = Ui.OpenForm1()
+                   form1.FolderBrowserDialog1.SelectedPath = Path.GetFullPath(".")
                    Using answers As New Answerer
                        form1.Button1.PerformClick()
                        form1.Btn_Restore.PerformClick()
                        Assert.Equal({"You did not select any backup task to be performed", " Please select the Backup set you would like to restore", "You did not choose any backup set to restore"}, answers.Messages)
+                   End Using
+                   Using answers As New Answerer With {.FolderPath = Path.GetFullPath(".")}
+                       form1.CheckBox_Restore_GsReg.Checked = True
+                       form1.Btn_Restore.PerformClick()
+                       Assert.Equal("The folder you chose is not a backup set of the selected tasks", answers.Messages.Last())
                    End Using
                    Assert.Equal("Please select task(s) to be performed", form1.ToolStripLabel2.Text)
                End Sub)

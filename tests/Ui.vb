@@ -94,8 +94,9 @@ Class Answerer
             Messages.Add(dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
             dialog.Close()
         ElseIf dialog IsNot Nothing AndAlso dialog.GetType().Name = "DialogForm" Then
+            If FolderPath = "" Then dialog.Close() : Return
             My.MyProject.Forms.Form1.FolderBrowserDialog1.SelectedPath = FolderPath
-            dialog.Close()
+            dialog.DialogResult = DialogResult.OK
         End If
     End Sub
 

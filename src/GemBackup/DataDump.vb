@@ -67,7 +67,7 @@ Public Class DataDump
                 p.WaitForExit()
                 p.Close()
                 p.Dispose()
-                IO.File.Delete(path & ExpFN & ".sql")
+                IO.File.Delete(path & "\" & ExpFN & ".sql")
                 For Each oldExpFN In filelist
                     IO.File.Delete(oldExpFN)
                 Next
@@ -87,20 +87,22 @@ Public Class DataDump
 
     Private Sub Compress(ByVal filetogz As String, ByVal gzfile As String)
         Try
-            Dim inputFile As New System.IO.FileStream(filetogz, System.IO.FileMode.Open)
-            Dim buf(CType(inputFile.Length, System.Int32) - 1) As Byte
-            inputFile.Read(buf, 0, inputFile.Length)
-            inputFile.Close()
+            Using inputFile As New System.IO.FileStream(filetogz, System.IO.FileMode.Open)
+                Dim buf(CType(inputFile.Length, System.Int32) - 1) As Byte
+                inputFile.Read(buf, 0, inputFile.Length)
+                inputFile.Close()
 
-            Dim outputFile As New System.IO.FileStream(gzfile, IO.FileMode.Create)
-            Dim info As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
+                Using outputFile As New System.IO.FileStream(gzfile, IO.FileMode.Create)
+                    Dim info As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
 
-            info.Write(buf, 0, buf.Length)
-            info.Close()
-            ' Errors are shown, not rethrown, so callers carry on with deleting older copies.
+                    info.Write(buf, 0, buf.Length)
+                    info.Close()
+                End Using
+            End Using
             My.Computer.FileSystem.DeleteFile(filetogz)
         Catch ex As Exception
-            MsgBox(ex.Message)
+            ' Errors go on to the callers, which show them and then keep the older copies.
+            Throw
         End Try
     End Sub
 

@@ -22,6 +22,8 @@ Public Class Launcher
 
     Private Sub Button_abord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_abord.Click
         Me.Visible = False
+        ' Form1, the main form, is hidden by now; closing it ends the program.
+        Form1.Close()
     End Sub
     ''' <summary>
     ''' One DataDump instance is reused for every backup click.
@@ -44,12 +46,14 @@ Public Class Launcher
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)
+                Exit Sub
             End Try
             Label3.Text = "Processing.. Please wait"
             export.ExportDB(locationToBackup & "\GemScriptorBackup\DataBase")
             export.ExportReg(locationToBackup & "\GemScriptorBackup\Reg")
         Else
             MsgBox("You must select a drive")
+            Exit Sub
         End If
         Label3.Text = "Done"
     End Sub

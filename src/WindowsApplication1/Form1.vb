@@ -89,12 +89,18 @@ Public Class Form1
         Dim SevenZipMcRegExtractString As String 'Declare variable for string used to extract Motion Controller settings 
         Dim SevenZipLogosExtractString As String 'Declare variable for string used to extract Logos files 
         MsgBox(" Please select the Backup set you would like to restore") 'Information message
-        FolderBrowserDialog1.ShowDialog()                                 'Show the folder browser dialog pop up and select destination
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog1.SelectedPath = "" 'Show the folder browser dialog pop up; Cancel clears a path left from earlier use
         RestoreOrigin = GetShortPath(FolderBrowserDialog1.SelectedPath)   'Copy the result into variable
         If RestoreOrigin = "" Then                                        'If variable has no value then the user pressed Cancel or close button at top
             MsgBox("You did not choose any backup set to restore")        'Therefore a message is displayed 
             Exit Sub
         End If
+        'Each selected task needs its archive in the chosen folder
+        If (CheckBox_Restore_GsReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & GsRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_McReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & McRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_Logos.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & LogoBackupUpFileName & ".zip")) Then
+            MsgBox("The folder you chose is not a backup set of the selected tasks")
+            Exit Sub
+        End If
+        Dim TempFolderExisted As Boolean = FileIO.FileSystem.DirectoryExists(TempFolderString) 'A C:\Temp that was already there is kept
         FileIO.FileSystem.CreateDirectory(TempFolderString) 'Create Temp folder to extract the files
         'Extract files and import settings to registry
         If CheckBox_Restore_GsReg.Checked = True Then
@@ -121,9 +127,8 @@ Public Class Form1
         ToolStripLabel2.ForeColor = Color.Red 'Change the text's color to red 
         ToolStripLabel2.Text = " Restore operations finished" 'Displaying message 
         ResetAllCheckBoxesAndRadioButtons() 'Uncheck all checkboxes and reset radio buttons 
-        ' Runs after every task, so C:\Temp and all of its contents are removed even if it existed
-        ' before the restore.
-        FileIO.FileSystem.DeleteDirectory(TempFolderString, FileIO.DeleteDirectoryOption.DeleteAllContents)
+        ' Runs after every task; C:\Temp is removed only when this restore created it.
+        If Not TempFolderExisted Then FileIO.FileSystem.DeleteDirectory(TempFolderString, FileIO.DeleteDirectoryOption.DeleteAllContents)
     End Sub
 
     ' Exit push button control 
@@ -146,6 +151,7 @@ Public Class Form1
                 McHivesBackup()
                 LogosFolderBackup()
                 Me.Dispose()
+                Exit Sub 'The disposed form is not shown
             End If
         Next
 
