@@ -131,7 +131,7 @@ Public Class JobTests
                    Assert.False(launcher.Visible)
                    form1.Visible = False
                    launcher.Show()
-                   launcher.Button_abord.PerformClick()
+                   launcher.Button_hide.PerformClick()
                    Assert.False(launcher.Visible)
                    Assert.True(form1.IsDisposed)
                End Sub)

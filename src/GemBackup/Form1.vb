@@ -21,7 +21,7 @@ Public Class Form1
     Dim McRegExportString As String = "REG.EXE EXPORT HKLM\SOFTWARE\Galil\ "
     Dim RegImportString As String = "REG.exe IMPORT "
     Dim McRegFileName As String = "McSettings"
-    Dim LogoBackupUpFileName As String = "Backup_Logos"
+    Dim LogoBackupFileName As String = "Backup_Logos"
     Dim LogoSource As String = "C:\PROGRA~1\Ixteren\Logos\*.*"
     ''' <summary>
     ''' The short 8.3 form keeps these command lines free of spaces, since all paths are passed to
@@ -84,7 +84,7 @@ Public Class Form1
     End Sub
 
     ' Restore push button control 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Restore.Click
+    Private Sub Btn_Restore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Restore.Click
         Dim SevenZipGsRegExtractString As String 'Declare variable for string used to extract GemScriptor settings
         Dim SevenZipMcRegExtractString As String 'Declare variable for string used to extract Motion Controller settings 
         Dim SevenZipLogosExtractString As String 'Declare variable for string used to extract Logos files 
@@ -96,7 +96,7 @@ Public Class Form1
             Exit Sub
         End If
         'Each selected task needs its archive in the chosen folder
-        If (CheckBox_Restore_GsReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & GsRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_McReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & McRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_Logos.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & LogoBackupUpFileName & ".zip")) Then
+        If (CheckBox_Restore_GsReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & GsRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_McReg.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & McRegFileName & CompressedRegExtension)) Or (CheckBox_Restore_Logos.Checked And Not FileIO.FileSystem.FileExists(RestoreOrigin & "\" & LogoBackupFileName & ".zip")) Then
             MsgBox("The folder you chose is not a backup set of the selected tasks")
             Exit Sub
         End If
@@ -120,7 +120,7 @@ Public Class Form1
         If CheckBox_Restore_Logos.Checked = True Then
             ' Logos are not staged in C:\Temp; they are extracted straight over the live Logos
             ' folder.
-            SevenZipLogosExtractString = SevenZipExtractString & RestoreOrigin & "\" & LogoBackupUpFileName & ".zip" & SevenZipExtractLogosOptionString
+            SevenZipLogosExtractString = SevenZipExtractString & RestoreOrigin & "\" & LogoBackupFileName & ".zip" & SevenZipExtractLogosOptionString
             Shell(SevenZipLogosExtractString, vbHide, True)
         End If
         Timer1.Start() 'Start time to display "restore operations finished" message
@@ -165,7 +165,7 @@ Public Class Form1
         Launcher.Show()
     End Sub
 
-    Private Sub CheckBox_SelectAllTasks_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Bckp_SelectAllTasks.CheckedChanged
+    Private Sub CheckBox_Bckp_SelectAllTasks_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Bckp_SelectAllTasks.CheckedChanged
         'Select all task from Backup
         If CheckBox_Bckp_SelectAllTasks.Checked = True Then
             CheckBox_Bckp_GsReg.Checked = True
@@ -260,8 +260,8 @@ Public Class Form1
         'The purpose of this sub is simply to consolidate all of the Logo's code into a single sub for the purposes of keeping 
         'Button1_click event light and simple
         Dim SevenZipCompressLogosFolderCommand As String 'Declare String format 
-        ' The .zip name must match what restore opens, LogoBackupUpFileName plus ".zip".
-        SevenZipCompressLogosFolderCommand = SevenZipZipCompressString & BackupPath & "\" & LogoBackupUpFileName & ".zip " & LogoSource
+        ' The .zip name must match what restore opens, LogoBackupFileName plus ".zip".
+        SevenZipCompressLogosFolderCommand = SevenZipZipCompressString & BackupPath & "\" & LogoBackupFileName & ".zip " & LogoSource
         Shell(SevenZipCompressLogosFolderCommand, vbHide, True) 'Compress Logos folder to backup location
     End Sub
 End Class

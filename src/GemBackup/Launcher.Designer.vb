@@ -28,7 +28,7 @@ Partial Class Launcher
         Me.Label1 = New System.Windows.Forms.Label()
         Me.HideF1 = New System.Windows.Forms.Timer(Me.components)
         Me.Button_deviceSelected = New System.Windows.Forms.Button()
-        Me.Button_abord = New System.Windows.Forms.Button()
+        Me.Button_hide = New System.Windows.Forms.Button()
         Me.Button_advanced = New System.Windows.Forms.Button()
         Me.ComboBox_avdevices = New System.Windows.Forms.ComboBox()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -55,14 +55,14 @@ Partial Class Launcher
         Me.Button_deviceSelected.Text = "Backup"
         Me.Button_deviceSelected.UseVisualStyleBackColor = True
         '
-        'Button_abord
+        'Button_hide
         '
-        Me.Button_abord.Location = New System.Drawing.Point(234, 45)
-        Me.Button_abord.Name = "Button_abord"
-        Me.Button_abord.Size = New System.Drawing.Size(75, 23)
-        Me.Button_abord.TabIndex = 2
-        Me.Button_abord.Text = "Hide"
-        Me.Button_abord.UseVisualStyleBackColor = True
+        Me.Button_hide.Location = New System.Drawing.Point(234, 45)
+        Me.Button_hide.Name = "Button_hide"
+        Me.Button_hide.Size = New System.Drawing.Size(75, 23)
+        Me.Button_hide.TabIndex = 2
+        Me.Button_hide.Text = "Hide"
+        Me.Button_hide.UseVisualStyleBackColor = True
         '
         'Button_advanced
         '
@@ -101,7 +101,7 @@ Partial Class Launcher
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ComboBox_avdevices)
         Me.Controls.Add(Me.Button_advanced)
-        Me.Controls.Add(Me.Button_abord)
+        Me.Controls.Add(Me.Button_hide)
         Me.Controls.Add(Me.Button_deviceSelected)
         Me.Controls.Add(Me.Label1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -114,7 +114,7 @@ Partial Class Launcher
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents HideF1 As System.Windows.Forms.Timer
     Friend WithEvents Button_deviceSelected As System.Windows.Forms.Button
-    Friend WithEvents Button_abord As System.Windows.Forms.Button
+    Friend WithEvents Button_hide As System.Windows.Forms.Button
     Friend WithEvents Button_advanced As System.Windows.Forms.Button
     Friend WithEvents ComboBox_avdevices As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -20,7 +20,7 @@ Public Class Launcher
         Me.Visible = False
     End Sub
 
-    Private Sub Button_abord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_abord.Click
+    Private Sub Button_hide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_hide.Click
         Me.Visible = False
         ' Form1, the main form, is hidden by now; closing it ends the program.
         Form1.Close()
@@ -62,7 +62,7 @@ Public Class Launcher
     ''' Wired to Click, so the list is rebuilt on every click; only ready drives with a volume label
     ''' appear.
     ''' </summary>
-    Private Sub ComboBox_avdevices_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_avdevices.Click
+    Private Sub ComboBox_avdevices_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_avdevices.Click
         ComboBox_avdevices.Items.Clear()
         For Each drive As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives
             If drive.IsReady = True AndAlso drive.VolumeLabel <> "" Then
