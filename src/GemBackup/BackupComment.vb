@@ -15,7 +15,7 @@ Public Class BackupComment
         Dim ichr As Integer
         For ichr = 0 To inval_chars.Length - 1
             If (str_test.Contains(inval_chars(ichr))) Then
-                MsgBox(" The string seems to contain at least one invalid character among \ / : * ? < > |" & Chr(13) & Chr(10) & _
+                MsgBox(" The string seems to contain at least one invalid character among \ / : * ? < > |" & vbCrLf & _
                        "please remove the characters and submit again. Spaces will be replaced by '_'")
 
                 Form1.BackupCommentString = ""

@@ -81,8 +81,7 @@ Public Class DataDump
 
     Private Function TimeNow() As String
         ' Zero-padded fields down to milliseconds keep names in time order when sorted.
-        Dim Time As String = DateTime.Now.ToString("yyyy_MM_dd_HH_mm_ss_fff")
-        Return Time
+        Return DateTime.Now.ToString("yyyy_MM_dd_HH_mm_ss_fff")
     End Function
 
     Private Sub Compress(ByVal filetogz As String, ByVal gzfile As String)
@@ -93,10 +92,10 @@ Public Class DataDump
                 inputFile.Close()
 
                 Using outputFile As New System.IO.FileStream(gzfile, IO.FileMode.Create)
-                    Dim info As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
+                    Dim gzip As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
 
-                    info.Write(buf, 0, buf.Length)
-                    info.Close()
+                    gzip.Write(buf, 0, buf.Length)
+                    gzip.Close()
                 End Using
             End Using
             My.Computer.FileSystem.DeleteFile(filetogz)
@@ -112,8 +111,8 @@ Public Class DataDump
 
         Dim NOW As String = TimeNow()
 
-        Dim vbfilelist() As String = Directory.GetFiles(path, MachineNumb & "_GEMScriptorConf_*")
-        Dim galvbfilelist() As String = Directory.GetFiles(path, MachineNumb & "_GalilConf_*")
+        Dim gemfilelist() As String = Directory.GetFiles(path, MachineNumb & "_GEMScriptorConf_*")
+        Dim galilfilelist() As String = Directory.GetFiles(path, MachineNumb & "_GalilConf_*")
 
         Try
             Shell("REG.EXE EXPORT " & GEMreg & " """ & path & "\" & MachineNumb & "_GEMScriptorConf_" & NOW & ".reg""", vbHide, True, 2000)
@@ -131,11 +130,11 @@ Public Class DataDump
             Compress(path & "\" & MachineNumb & "_GalilConf_" & NOW & ".reg", path & "\" & MachineNumb & "_GalilConf_" & NOW & ".go")
             IO.File.Delete(path & "\" & MachineNumb & "_GalilConf_" & NOW & ".reg")
 
-            For Each GEMFN In vbfilelist
+            For Each GEMFN In gemfilelist
                 IO.File.Delete(GEMFN)
             Next
 
-            For Each GalilFN In galvbfilelist
+            For Each GalilFN In galilfilelist
                 IO.File.Delete(GalilFN)
             Next
         Catch ex As Exception
