@@ -85,24 +85,20 @@ Public Class DataDump
     End Function
 
     Private Sub Compress(ByVal filetogz As String, ByVal gzfile As String)
-        Try
-            Using inputFile As New System.IO.FileStream(filetogz, System.IO.FileMode.Open)
-                Dim buf(CType(inputFile.Length, System.Int32) - 1) As Byte
-                inputFile.Read(buf, 0, inputFile.Length)
-                inputFile.Close()
+        ' Errors go on to the callers, which show them and then keep the older copies.
+        Using inputFile As New System.IO.FileStream(filetogz, System.IO.FileMode.Open)
+            Dim buf(CType(inputFile.Length, System.Int32) - 1) As Byte
+            inputFile.Read(buf, 0, inputFile.Length)
+            inputFile.Close()
 
-                Using outputFile As New System.IO.FileStream(gzfile, IO.FileMode.Create)
-                    Dim gzip As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
+            Using outputFile As New System.IO.FileStream(gzfile, IO.FileMode.Create)
+                Dim gzip As New System.IO.Compression.GZipStream(outputFile, IO.Compression.CompressionMode.Compress, False)
 
-                    gzip.Write(buf, 0, buf.Length)
-                    gzip.Close()
-                End Using
+                gzip.Write(buf, 0, buf.Length)
+                gzip.Close()
             End Using
-            My.Computer.FileSystem.DeleteFile(filetogz)
-        Catch ex As Exception
-            ' Errors go on to the callers, which show them and then keep the older copies.
-            Throw
-        End Try
+        End Using
+        My.Computer.FileSystem.DeleteFile(filetogz)
     End Sub
 
     Public Sub ExportReg(ByVal path As String)
